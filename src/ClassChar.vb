@@ -161,8 +161,8 @@ Public Class ClassChar
         id = ReadBufferNum(buffer, pIDOffset, 4)
         type = ReadBufferNum(buffer, pTypeOffset, 4)
         style = ReadBufferNum(buffer, pStyleOffset, 4)
-        ' For example, with stockTotal = 2 this gives locationOffset + 516.
-        SecuOffset = locationOffset + (stockTotal * 12) + 492
+        ' The field follows the 16-byte stock entries: with stockTotal = 2 this gives locationOffset + 524.
+        SecuOffset = locationOffset + (stockTotal * stockHoldInterval) + 492
 
         If id = 16 Then
 
@@ -197,7 +197,7 @@ Public Class ClassChar
         stock1IDOffset = locationOffset + 144
         stock1HoldOffset = locationOffset + 148
 
-        SecuOffset = locationOffset + (stockTotal * 12) + 492
+        SecuOffset = locationOffset + (stockTotal * stockHoldInterval) + 492
     End Sub
     ''' <summary>
     ''' The buffer must already be resized for the current stockTotal and secu field, or these
