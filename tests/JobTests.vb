@@ -30,12 +30,6 @@ Public Class JobTests
         Return result
     End Function
 
-    Private Function Reread(ByVal player As Integer, ByVal offset As Long) As ClassChar
-        Dim fresh As New ClassChar(buffer, offset)
-        fresh.setID(buffer, &H24 + 4 * player, &H88 + 12 * player)
-        Return fresh
-    End Function
-
     <Fact>
     Public Sub OpenReadsEachPlayerAfterTheExtraFieldAndTheStockName()
         Assert.Equal(RecordStart(3) + 492 + 32 + 4, offsets(1))
@@ -53,7 +47,7 @@ Public Class JobTests
         Dim grown As Integer = SaveChange(0, 15, 4321, 8, Stocks(3, 500, 7, 200, 12, 50))
         Assert.Equal(16L, grown)
         Assert.Equal(original.Length + 16, buffer.Length)
-        Dim fresh As ClassChar = Reread(0, offsets(0))
+        Dim fresh As ClassChar = ReadPlayer(buffer, 0, offsets(0))
         Assert.Equal(players(0).cString, fresh.cString)
         Assert.Contains("Cash: 4321", fresh.cString)
         Assert.Contains("duel: 1", fresh.cString)
@@ -63,16 +57,16 @@ Public Class JobTests
 
         players(1).updateOffset(grown)
         Assert.Equal(0L, SaveChange(1, 1, 7777, -1, Stocks(7, 300)))
-        Assert.Contains("Cash: 7777", Reread(1, offsets(1) + grown).cString)
+        Assert.Contains("Cash: 7777", ReadPlayer(buffer, 1, offsets(1) + grown).cString)
 
         Assert.Equal(-32L, SaveChange(0, 15, 4321, 8, Stocks(12, 50)))
         Assert.Equal(original.Length - 16, buffer.Length)
-        fresh = Reread(0, offsets(0))
+        fresh = ReadPlayer(buffer, 0, offsets(0))
         Assert.Equal(1L, fresh.getStockTotal)
         Assert.Equal(0L, fresh.getStockHoldNo(3))
         Assert.Equal(50L, fresh.getStockHoldNo(12))
         Assert.Equal(8L, ReadBufferNum(buffer, offsets(0) + 492 + 16, 4))
-        Assert.Contains("Cash: 7777", Reread(1, offsets(1) - 16).cString)
+        Assert.Contains("Cash: 7777", ReadPlayer(buffer, 1, offsets(1) - 16).cString)
     End Sub
 
     <Fact>

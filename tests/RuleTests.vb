@@ -84,8 +84,10 @@ Public Class RuleTests
             boxes(i) = New TextBox
         Next
 
-        players(0).displayChar(combos(0), combos(1), combos(2), boxes(0), boxes(1), boxes(2), boxes(3), boxes(4), boxes(5), _
-                               combos(3), boxes(6), boxes(7), boxes(8), boxes(9), combos(4), combos(5))
+        Dim show = Sub(player As ClassChar) player.displayChar(combos(0), combos(1), combos(2), boxes(0), boxes(1), boxes(2), _
+                    boxes(3), boxes(4), boxes(5), combos(3), boxes(6), boxes(7), boxes(8), boxes(9), combos(4), combos(5))
+
+        show(players(0))
         Assert.Equal(15, combos(0).SelectedIndex)
         Assert.Equal(1, combos(1).SelectedIndex)
         Assert.Equal("1000", boxes(1).Text)
@@ -93,8 +95,7 @@ Public Class RuleTests
         Assert.Equal("9", boxes(9).Text)
         Assert.True(boxes(9).Enabled)
 
-        players(1).displayChar(combos(0), combos(1), combos(2), boxes(0), boxes(1), boxes(2), boxes(3), boxes(4), boxes(5), _
-                               combos(3), boxes(6), boxes(7), boxes(8), boxes(9), combos(4), combos(5))
+        show(players(1))
         Assert.Equal(1, combos(0).SelectedIndex)
         Assert.Equal("-", boxes(9).Text)
         Assert.False(boxes(9).Enabled)

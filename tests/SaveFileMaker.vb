@@ -71,9 +71,15 @@ Module SaveFileMaker
                 If(ReadBufferNum(buffer, &H88 + 12 * (i - 1), 4) = 16, 4, 0)
         Next
         For i As Integer = 0 To players - 1
-            result(i) = New ClassChar(buffer, offsets(i))
-            result(i).setID(buffer, &H24 + 4 * i, &H88 + 12 * i)
+            result(i) = ReadPlayer(buffer, i, offsets(i))
         Next
+        Return result
+    End Function
+
+    ''' <summary>ClassChar.New and setID for player's record at offset, as the open handler calls them.</summary>
+    Public Function ReadPlayer(ByVal buffer As IO.MemoryStream, ByVal player As Integer, ByVal offset As Long) As ClassChar
+        Dim result As New ClassChar(buffer, offset)
+        result.setID(buffer, &H24 + 4 * player, &H88 + 12 * player)
         Return result
     End Function
 
