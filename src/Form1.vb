@@ -508,10 +508,10 @@ Public Class Form1
                 saveFile(buffer, saveFileName)
 
                 MessageBox.Show("存檔完成")
+            Else
+                ' ~瞅ぃe
+                MessageBox.Show("無法儲存! 數據驗證失敗，請留意紅色底的部份！", "無法儲存", MessageBoxButtons.OK)
             End If
-        Else
-            ' ~瞅ぃe
-            MessageBox.Show("無法儲存! 數據驗證失敗，請留意紅色底的部份！", "無法儲存", MessageBoxButtons.OK)
         End If
     End Sub
 

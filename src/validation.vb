@@ -30,7 +30,12 @@ Module validation
             isLong = False
         Else
             Dim dataNow As Long
-            dataNow = CLng(tbxData.Text)
+            ' Digits past a Long's range are clamped like any other value above maxValue.
+            Try
+                dataNow = CLng(tbxData.Text)
+            Catch ex As OverflowException
+                dataNow = Long.MaxValue
+            End Try
             If dataNow < minValue Then
                 tbxData.Text = CStr(minValue)
             ElseIf dataNow > maxValue Then

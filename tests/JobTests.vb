@@ -1,6 +1,6 @@
 ''' <summary>
 ''' One test a job: open, store a player's edits, character 16's extra field, save, backup and
-''' validation, through the modules and ClassChar as Form1 calls them.
+''' validation, through the modules and ClassChar as Form1 calls them, and Form1 for a refused save.
 ''' </summary>
 Public Class JobTests
     ' Player 0 is character 16 with stocks 3 and 7, player 1 holds stock 7, player 2 none.
@@ -95,9 +95,18 @@ Public Class JobTests
         Assert.Equal(1L, whoIsTop(New Long() {5, 9, 9}))
         Assert.Equal(-1, whoIsTop(New Long() {0, 0, 0}))
 
-        Dim path As String = IO.Path.GetTempFileName()
+        Dim path As String = TempSave(New Byte() {})
         buffer.Position = 100
         Assert.True(saveFile(buffer, path))
+        Assert.Equal(original, IO.File.ReadAllBytes(path))
+
+        ' File > Save with a field that fails validation writes nothing and says so.
+        Dim captions As New List(Of String)
+        Using form As Form1 = OpenInForm(path, captions)
+            form.tbxCash.Text = "abc"
+            form.mnuFileSave.PerformClick()
+        End Using
+        Assert.Equal(New String() {"無法儲存"}, captions)
         Assert.Equal(original, IO.File.ReadAllBytes(path))
     End Sub
 
@@ -116,6 +125,9 @@ Public Class JobTests
         Assert.True(isLong(box, 0, 99))
         Assert.Equal("99", box.Text)
         Assert.Equal(Color.White, box.BackColor)
+        box.Text = New String("9"c, 20)
+        Assert.True(isLong(box, 0, 99))
+        Assert.Equal("99", box.Text)
         For Each bad As String In {"", "-5", "1.5"}
             box.Text = bad
             Assert.False(isLong(box, 0, 99))

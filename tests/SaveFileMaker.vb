@@ -83,9 +83,43 @@ Module SaveFileMaker
         Return result
     End Function
 
+    ''' <summary>
+    ''' Writes data to game.sav in a new folder. Mono's open dialog lists the folder while it opens,
+    ''' and accepting it during a long list can hang, so the folder holds nothing else.
+    ''' </summary>
     Public Function TempSave(ByVal data() As Byte) As String
-        Dim path As String = IO.Path.GetTempFileName()
+        Dim folder As String = IO.Path.Combine(IO.Path.GetTempPath(), IO.Path.GetRandomFileName())
+        Dim path As String = IO.Path.Combine(IO.Directory.CreateDirectory(folder).FullName, "game.sav")
         IO.File.WriteAllBytes(path, data)
         Return path
+    End Function
+
+    ''' <summary>
+    ''' Shows Form1 and opens path through File > Open. A timer answers each dialog from then on:
+    ''' the open dialog with its accept button, a later message box with OK, adding its caption to
+    ''' captions. Disposing the form stops the timer.
+    ''' </summary>
+    Public Function OpenInForm(ByVal path As String, ByVal captions As List(Of String)) As Form1
+        Dim form As New Form1
+        Dim opened As Boolean = False
+        Dim timer As New Timer With {.Interval = 50}
+        AddHandler timer.Tick, Sub()
+                                   For Each dialog As Form In Application.OpenForms.OfType(Of Form)().ToArray()
+                                       If dialog Is form Then
+                                       ElseIf Not opened Then
+                                           dialog.AcceptButton.PerformClick()
+                                       Else
+                                           captions.Add(dialog.Text)
+                                           dialog.DialogResult = DialogResult.OK
+                                       End If
+                                   Next
+                               End Sub
+        AddHandler form.Disposed, Sub() timer.Dispose()
+        form.Show()
+        timer.Start()
+        form.OpenFileDialog1.FileName = path
+        form.mnuFileOpen.PerformClick()
+        opened = True
+        Return form
     End Function
 End Module
