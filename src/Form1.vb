@@ -251,7 +251,8 @@ Public Class Form1
 
     End Sub
     Private Sub cmbPlayer_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbPlayer.SelectedIndexChanged
-        changePlayer()
+        ' changePlayer's reset to the shown player after a No lands here too, and is no switch.
+        If cmbPlayer.SelectedIndex <> editingPlayer Then changePlayer()
     End Sub
 
     Private Sub cmbPlayer_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbPlayer.Enter

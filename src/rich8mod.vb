@@ -108,6 +108,7 @@ Module rich8mod
             loading.Close()
             loading = Nothing
         Catch ex As Exception
+            If Not loading Is Nothing Then loading.Close()
             MessageBox.Show(ex.ToString)
         End Try
 
