@@ -66,37 +66,9 @@ Module rich8mod
     ''' </summary>
     Public Sub loadFileToMemory(ByVal saveFile As String, ByRef buffer As Object)
         'loading the file to buffer : MemoryStream
-        Const bufferSize As Integer = 4096
-        Dim ft As Double
-
         Dim loading As System.IO.FileStream
         Dim fileLen As Long
         Dim data() As Byte
-        Dim num As Long
-
-        Dim i As Int64
-        Dim fileTimer As Double
-
-        Dim k As Integer
-
-        Dim openState2 As Integer
-
-        Dim FileRead As Long
-        Dim FileReadOffset As Long
-        Dim BytesRead As Long
-        Dim TotalDataRead As Long
-
-        Dim Data1() As Byte
-        Dim Data2() As Byte
-
-        ReDim Data1(3)
-        ReDim Data2(3)
-
-        ReDim Data2(15)
-
-
-        ft = VB.Timer
-        TotalDataRead = 0
 
         Try
             loading = System.IO.File.Open(saveFile, IO.FileMode.Open, IO.FileAccess.Read)
@@ -111,10 +83,6 @@ Module rich8mod
             If Not loading Is Nothing Then loading.Close()
             MessageBox.Show(ex.ToString)
         End Try
-
-        fileTimer = VB.Timer
-
-        fileTimer = fileTimer - ft
     End Sub
 
     ''' <summary>
