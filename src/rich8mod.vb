@@ -247,8 +247,8 @@ Module rich8mod
     Public Function numToFileFormat(ByVal no As Long, ByVal arrayLen As Integer) As Byte()
         'change the number to arrayLen-length array.
         Dim i As Integer
-        Dim fibase As Long
-        Dim ceFarword As Double
+        Dim placeValue As Long
+        Dim quotient As Double
         Dim data() As Byte
 
         ReDim data(arrayLen - 1)
@@ -256,14 +256,14 @@ Module rich8mod
         ' Fills from the highest byte down, in the same little-endian order CNum reads. 10000 in 2
         ' bytes gives data(1) = 39 and data(0) = 16. A negative number gives all zeros.
         For i = arrayLen - 1 To 0 Step -1
-            fibase = CLng(256 ^ i)
-            ceFarword = no / fibase
-            If ceFarword > 255 Then
+            placeValue = CLng(256 ^ i)
+            quotient = no / placeValue
+            If quotient > 255 Then
                 data(i) = 255
-                no = CLng(no - fibase * Int(ceFarword))
-            ElseIf ceFarword >= 1 Then
-                data(i) = CByte(Int(ceFarword))
-                no = CLng(no - fibase * Int(ceFarword))
+                no = CLng(no - placeValue * Int(quotient))
+            ElseIf quotient >= 1 Then
+                data(i) = CByte(Int(quotient))
+                no = CLng(no - placeValue * Int(quotient))
             Else
                 data(i) = 0
             End If
@@ -319,8 +319,8 @@ Module rich8mod
         'the size of both old and new file(minisize)
         Dim totalDataSize As Long
 
-        'the size of the new file after insert data
-        Dim newFileSize As Long
+        'the size of the tail: the inserted data, then the old data from startOffset
+        Dim tailSize As Long
 
         Dim msOutput As System.IO.MemoryStream
         Dim msNewBufferExtension As System.IO.MemoryStream
@@ -331,10 +331,10 @@ Module rich8mod
         totalDataSize = buffer.Length + BinaryArray.Length
         ' A 100-byte file with startOffset 40 and 8 inserted bytes gives a 68-byte tail stream and
         ' a 108-byte result.
-        newFileSize = (buffer.length - startOffset) + BinaryArray.Length
+        tailSize = (buffer.length - startOffset) + BinaryArray.Length
 
         msOutput = New System.IO.MemoryStream(totalDataSize)
-        msNewBufferExtension = New System.IO.MemoryStream(newFileSize)
+        msNewBufferExtension = New System.IO.MemoryStream(tailSize)
         ReDim dataBuf(4095)
 
         msNewBufferExtension.Position = 0
