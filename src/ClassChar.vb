@@ -236,7 +236,6 @@ Public Class ClassChar
 
             ' An empty slot is stored as all ones rather than 0.
             If cardArray(i) = 0 Then
-                lngTemp = card1Offset + (i * cardInterval)
                 WriteBufferNum(buffer, lngTemp, cFFFFFFFF, 4)
             Else
                 WriteBufferNum(buffer, lngTemp, cardArray(i), 4)
@@ -375,7 +374,7 @@ Public Class ClassChar
 
             secu = isecuDay
 
-            Dim temp As Byte() = New Byte(3) {}
+            Dim temp As Byte()
 
             temp = numToFileFormat(secu, 4)
 
@@ -529,10 +528,10 @@ Public Class ClassChar
 
     Public Sub displayCard(ByRef cmbCardArray() As ComboBox)
 
-        For i As Object = 0 To 7
+        For i As Integer = 0 To 7
             ' The card value is the combo index, so each card combo needs at least 50 items to
             ' hold values 0 to 49.
-            cmbCardArray(CInt(i)).SelectedIndex = CInt(cardArray(CInt(i)))
+            cmbCardArray(i).SelectedIndex = CInt(cardArray(i))
 
         Next
 
@@ -578,12 +577,12 @@ Public Class ClassChar
     ''' </summary>
     Private Sub writeStockBuffer(ByRef buffer As System.IO.MemoryStream, ByVal orgStockTotal As Integer)
         If orgStockTotal < stockTotal Then
-            Dim total As Object = stockTotal - orgStockTotal
-            Dim byteNo As Object = total * stockHoldInterval
+            Dim total As Integer = stockTotal - orgStockTotal
+            Dim byteNo As Integer = total * stockHoldInterval
             WriteBufferNum(buffer, stockTotalOffset, stockTotal, 4)
 
-            Dim temp(CInt(byteNo - 1)) As Byte
-            For i As Integer = 0 To CInt(byteNo - 1)
+            Dim temp(byteNo - 1) As Byte
+            For i As Integer = 0 To byteNo - 1
                 temp(i) = 1
             Next
             buffer.Flush()
@@ -593,14 +592,14 @@ Public Class ClassChar
 
 
         ElseIf orgStockTotal > stockTotal Then
-            Dim total As Object = orgStockTotal - stockTotal
-            Dim byteNo As Object = total * stockHoldInterval
+            Dim total As Integer = orgStockTotal - stockTotal
+            Dim byteNo As Integer = total * stockHoldInterval
             WriteBufferNum(buffer, stockTotalOffset, stockTotal, 4)
             buffer.Flush()
 
             ' Cuts the trailing entries. Going from 3 to 1 removes 32 bytes starting at
             ' stock1IDOffset + 16.
-            buffer = removeDataFromMS(buffer, (stockTotal * stockHoldInterval) + stock1IDOffset, CLng(byteNo))
+            buffer = removeDataFromMS(buffer, (stockTotal * stockHoldInterval) + stock1IDOffset, byteNo)
         End If
 
     End Sub

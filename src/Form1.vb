@@ -490,7 +490,7 @@ Public Class Form1
                     topStockholder(stock) = whoIsTop(playerHoldStock)
 
                     '腹乳附甙v
-                    Dim stockNameOffset As Object
+                    Dim stockNameOffset As Long
                     ' The top-holder field lies 888 bytes after each stock's name, in the same
                     ' &H37C-spaced block.
                     stockNameOffset = stock1NameOffset + (players * 12) + (stockNameInterval * stock) + 888
