@@ -282,10 +282,9 @@ Public Class Form1
         If editingPlayer <> -1 Then
             If validData() Then
                 '{片e氦お计戈腑昂
-                Dim tmp As Integer
                 ' Must run before displayCharInfo, because the display overwrites the form with
                 ' the next player's values.
-                tmp = saveInfoToClass()
+                saveInfoToClass()
                 '[命s肚圉戳
                 displayCharInfo()
             Else
@@ -308,7 +307,6 @@ Public Class Form1
 
     Public Function validData() As Boolean
         Dim i As Integer
-        Dim returnflag As Boolean = True
 
         'Character infomation
         If (Not isLong(tbxPoints, 0, 65525)) Then Return False
@@ -372,8 +370,7 @@ Public Class Form1
             god As Long
         Dim cardNoArray() As Long, _
             stockNoArray() As Long, i As Integer, _
-            offsetChanged As Integer, _
-            stockTotal As Integer
+            offsetChanged As Integer
 
         playerID = cmbChar.SelectedIndex
         ctrlType = cmbCtrlType.SelectedIndex
@@ -403,11 +400,8 @@ Public Class Form1
         Next
 
         '獺跑DΩ计
-        stockTotal = playerArray(editingPlayer).getStockTotal
-
         ReDim stockNoArray(15)
         For i = 0 To 16 - 1
-            stockNoArray(i) = CLng(tbxStockHoldNoArray(i).Text)
             stockNoArray(i) = CLng(tbxStockHoldNoArray(i).Text)
         Next
 
@@ -464,9 +458,6 @@ Public Class Form1
         ' Saving needs a player shown, because the form values are stored into that player first.
         If editingPlayer <> -1 Then 'ぃ星甏絏邯姗
             '{翴EU
-            Dim canSave As Boolean
-            canSave = validData()
-
             If validData() Then
 
                 '{片e邯姗魁昂
