@@ -112,13 +112,13 @@ Public Class Form1
             ' The header holds a 12-byte entry per player, so every record after it shifts by
             ' players * 12. Example: 4 players put the first player's record at &H4D90 + 48 =
             ' &H4DC0.
-            playerInfoOffset(0) = players * 12 + locationOffset
+            playerInfoOffset(0) = players * playerInfoInterval + locationOffset
 
             '[發C1|LLs?[D弗@妓肚姗
             cmbPlayer.Items.Clear()
 
             Dim stockOffset As Long
-            Dim startOffset As Long = players * 12
+            Dim startOffset As Long = players * playerInfoInterval
             For i = 0 To 15
                 ' The 16 stock names also come after the players * 12 header, &H37C bytes apart,
                 ' with 8 bytes read for each.
@@ -146,7 +146,7 @@ Public Class Form1
                 ' holding, plus any 4-byte extra. Example: 3 holdings give 492 + 48 = 540 bytes to
                 ' the next player.
                 playerInfoOffset(i) = playerInfoOffset(i - 1) + playerInterval + _
-                                    (ReadBufferNum(buffer, stockOffset, 4) * &H10) + overLayID
+                                    (ReadBufferNum(buffer, stockOffset, 4) * stockHoldInterval) + overLayID
             Next
 
             '簝C肚お计@欹爹更陪睿蓼XΑ计
@@ -199,7 +199,7 @@ Public Class Form1
 
         '魁J计
         Dim stockStartOffset As Long
-        stockStartOffset = tmpPlayers * 12
+        stockStartOffset = tmpPlayers * playerInfoInterval
         For i = 0 To 15
             offset = stock1NameOffset + stockStartOffset + (stockNameInterval * i)
             tbxTest.AppendText("Stock " & i & " : " & getBinaryString(buffer, offset, 8) & Environment.NewLine)
@@ -207,7 +207,7 @@ Public Class Form1
         tbxTest.AppendText(Environment.NewLine)
 
         '嘿JヘyΑC
-        startOffset = tmpPlayers * 12
+        startOffset = tmpPlayers * playerInfoInterval
         Dim z As Integer
         For z = 1 To tmpPlayers
             tbxTest.AppendText("<" & z & "P>" & Environment.NewLine)
@@ -244,7 +244,7 @@ Public Class Form1
             tbxTest.AppendText(Environment.NewLine)
             ' Moves to the next record by its stock count times 16 plus the fixed 492 bytes, with
             ' no 4-byte extra.
-            startOffset = startOffset + (stockTotal * 16 + playerInterval)
+            startOffset = startOffset + (stockTotal * stockHoldInterval + playerInterval)
             MessageBox.Show(startOffset)
 
         Next
@@ -484,7 +484,7 @@ Public Class Form1
                     Dim stockNameOffset As Long
                     ' The top-holder field lies 888 bytes after each stock's name, in the same
                     ' &H37C-spaced block.
-                    stockNameOffset = stock1NameOffset + (players * 12) + (stockNameInterval * stock) + 888
+                    stockNameOffset = stock1NameOffset + (players * playerInfoInterval) + (stockNameInterval * stock) + 888
                     If topStockholder(stock) = -1 Then
                         ' -1 from whoIsTop means no player qualifies, and it is written as all
                         ' four bytes set.
