@@ -79,7 +79,7 @@ Public Class Form1
     '涵數範圍玾Ww}B
     '涵數範圍柬漱〃|
 #Region "涵數UI"
-    Private Sub MenuItem2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuFileOpen.Click
+    Private Sub mnuFileOpen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuFileOpen.Click
         If OpenFileDialog1.ShowDialog = DialogResult.OK Then
             setEnable(True)
             ' Cleared before loading so changePlayer does not save the old file's form values into
@@ -100,7 +100,7 @@ Public Class Form1
 
             'D妓啪JヘyΑ爹腹
             Dim firstPlayerID As Long = ReadBufferNum(buffer, p1IDOffset, 4)
-            Dim overLayID As Integer = 0
+            Dim secuBytes As Integer = 0
 
             '簝ヘy计邯姗
             Dim i As Integer
@@ -135,9 +135,9 @@ Public Class Form1
 
                 'Check plugin
                 If ReadBufferNum(buffer, p1IDOffset + (playerInfoInterval * (i - 1)), 4) = &H10 Then
-                    overLayID = 4
+                    secuBytes = 4
                 Else
-                    overLayID = 0
+                    secuBytes = 0
                 End If
 
                 'Set offset
@@ -146,7 +146,7 @@ Public Class Form1
                 ' holding, plus any 4-byte extra. Example: 3 holdings give 492 + 48 = 540 bytes to
                 ' the next player.
                 playerInfoOffset(i) = playerInfoOffset(i - 1) + playerInterval + _
-                                    (ReadBufferNum(buffer, stockOffset, 4) * stockHoldInterval) + overLayID
+                                    (ReadBufferNum(buffer, stockOffset, 4) * stockHoldInterval) + secuBytes
             Next
 
             '簝C肚お计@欹爹更陪睿蓼XΑ计
@@ -432,7 +432,7 @@ Public Class Form1
     '涵数范围柬漱〃|
 #Region "砆u"
     '餅⊿
-    Private Sub MenuItem4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuFileBackup.Click
+    Private Sub mnuFileBackup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuFileBackup.Click
         '逼喷籔癩
 
         If Not saveFileName = "" Then
@@ -447,14 +447,14 @@ Public Class Form1
     End Sub
 
     '碞斩
-    Private Sub MenuItem6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuExit.Click
+    Private Sub mnuExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuExit.Click
         If MessageBox.Show("您真的要離開嗎?", "結束", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
             Me.Close()
         End If
     End Sub
 
     '眤肹
-    Private Sub MenuItem3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuFileSave.Click
+    Private Sub mnuFileSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuFileSave.Click
         ' Saving needs a player shown, because the form values are stored into that player first.
         If editingPlayer <> -1 Then 'ぃ星甏絏邯姗
             '{翴EU
@@ -508,7 +508,7 @@ Public Class Form1
     End Sub
 
     '闽uXX
-    Private Sub MenuItem8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuAboutEditor.Click
+    Private Sub mnuAboutEditor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuAboutEditor.Click
 
         Dim frmAboutEditor As New frmAbout
         frmAboutEditor.Show()
@@ -548,7 +548,7 @@ Public Class Form1
     '厩ネぐ鼻腹
     Private Sub generateStockHoldCtrls()
         Dim i As Integer, y As Integer = 0, xStart As Integer = 16
-        Dim yStart As Integer = 96
+        Dim tbxXStart As Integer = 96
         ' Lays out two columns of eight: stocks 0-7 on the left and 8-15 on the right, with the
         ' row counter reset at 8.
         For i = 0 To 15
@@ -556,7 +556,7 @@ Public Class Form1
 
             If i = 8 Then
                 xStart = 176
-                yStart = 256
+                tbxXStart = 256
                 y = 0
             End If
 
@@ -568,9 +568,7 @@ Public Class Form1
             tbxStockHoldNoArray(i) = New TextBox
             tbxStockHoldNoArray(i).Size = New Size(56, 22)
 
-            ' yStart is used here as the text box's x position: 96 in the first column, 256 in the
-            ' second.
-            tbxStockHoldNoArray(i).Location = New Point(yStart, 20 + (25 * y))
+            tbxStockHoldNoArray(i).Location = New Point(tbxXStart, 20 + (25 * y))
 
             grpStockHold.Controls.Add(lblStockHoldIDArray(i))
             grpStockHold.Controls.Add(tbxStockHoldNoArray(i))
