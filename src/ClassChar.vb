@@ -27,7 +27,7 @@ Public Class ClassChar
     Private pointOffset As Long
     Private cashOffset As Long
     Private savingOffset As Long
-    Private lordOffset As Long
+    Private loanOffset As Long
     Private card1Offset As Long
     ''' <summary>
     ''' Eight 4-byte card slots run from +108 to +140 (108 + 8 * 4), ending where stockTotal begins.
@@ -59,7 +59,7 @@ Public Class ClassChar
     Private points As Long
     Private cash As Long
     Private saving As Long
-    Private lord As Long
+    Private loan As Long
     Private location As Long
     Private direction As Long
     Private god As Long
@@ -95,7 +95,7 @@ Public Class ClassChar
         cashOffset = locationOffset + 72
 
         savingOffset = locationOffset + 76
-        lordOffset = locationOffset + 80
+        loanOffset = locationOffset + 80
 
         card1Offset = locationOffset + 108
         stockTotalOffset = locationOffset + 140
@@ -116,7 +116,7 @@ Public Class ClassChar
         points = ReadBufferNum(buffer, pointOffset, 4)
         cash = ReadBufferNum(buffer, cashOffset, 4)
         saving = ReadBufferNum(buffer, savingOffset, 4)
-        lord = ReadBufferNum(buffer, lordOffset, 4)
+        loan = ReadBufferNum(buffer, loanOffset, 4)
 
         stockTotal = ReadBufferNum(buffer, stockTotalOffset, 4)
 
@@ -189,7 +189,7 @@ Public Class ClassChar
         cashOffset = locationOffset + 72
 
         savingOffset = locationOffset + 76
-        lordOffset = locationOffset + 80
+        loanOffset = locationOffset + 80
 
         card1Offset = locationOffset + 108
 
@@ -221,7 +221,7 @@ Public Class ClassChar
         WriteBufferNum(buffer, pointOffset, points, 4)
         WriteBufferNum(buffer, cashOffset, cash, 4)
         WriteBufferNum(buffer, savingOffset, saving, 4)
-        WriteBufferNum(buffer, lordOffset, lord, 4)
+        WriteBufferNum(buffer, loanOffset, loan, 4)
         WriteBufferNum(buffer, stockTotalOffset, stockTotal, 4)
         If id = 16 Then
 
@@ -279,7 +279,7 @@ Public Class ClassChar
     ''' resize. The caller can use this with updateOffset. iid, itransport and iduelno are
     ''' zero-based combo indexes and are stored plus 1.
     ''' </summary>
-    Public Function saveChange(ByRef buffer As System.IO.MemoryStream, ByVal iid As Long, ByVal iStyle As Long, ByVal ipoints As Long, ByVal icash As Long, ByVal isaving As Long, ByVal ilord As Long, ByVal ilocation As Long, ByVal idirection As Long, ByVal igod As Long, ByVal igodeffect As Long, ByVal istepwalk As Long, ByVal iinvisible As Long, ByVal isecuDay As Long, ByVal itype As Integer, ByVal itransport As Integer, ByVal iduelno As Integer, ByVal icardArray() As Long, ByVal istockHoldArray() As Long) As Integer
+    Public Function saveChange(ByRef buffer As System.IO.MemoryStream, ByVal iid As Long, ByVal iStyle As Long, ByVal ipoints As Long, ByVal icash As Long, ByVal isaving As Long, ByVal iloan As Long, ByVal ilocation As Long, ByVal idirection As Long, ByVal igod As Long, ByVal igodeffect As Long, ByVal istepwalk As Long, ByVal iinvisible As Long, ByVal isecuDay As Long, ByVal itype As Integer, ByVal itransport As Integer, ByVal iduelno As Integer, ByVal icardArray() As Long, ByVal istockHoldArray() As Long) As Integer
 
         Dim returnTemp As Integer
         Dim temp As Byte()
@@ -327,7 +327,7 @@ Public Class ClassChar
         cash = icash
         saving = isaving
 
-        lord = ilord
+        loan = iloan
 
         location = ilocation
         direction = idirection
@@ -363,7 +363,7 @@ Public Class ClassChar
     ''' <summary>
     ''' Leaves stock holdings untouched. The return value here is 1, -1 or 0, not a byte count.
     ''' </summary>
-    Public Function saveChange(ByRef buffer As System.IO.MemoryStream, ByVal iid As Long, ByVal istyle As Long, ByVal ipoints As Long, ByVal icash As Long, ByVal isaving As Long, ByVal ilord As Long, ByVal ilocation As Long, ByVal idirection As Long, ByVal igod As Long, ByVal igodeffect As Long, ByVal istepwalk As Long, ByVal iinvisible As Long, ByVal isecuDay As Long, ByVal itype As Integer, ByVal itransport As Integer, ByVal iduelno As Integer, ByVal icardArray() As Long) As Integer
+    Public Function saveChange(ByRef buffer As System.IO.MemoryStream, ByVal iid As Long, ByVal istyle As Long, ByVal ipoints As Long, ByVal icash As Long, ByVal isaving As Long, ByVal iloan As Long, ByVal ilocation As Long, ByVal idirection As Long, ByVal igod As Long, ByVal igodeffect As Long, ByVal istepwalk As Long, ByVal iinvisible As Long, ByVal isecuDay As Long, ByVal itype As Integer, ByVal itransport As Integer, ByVal iduelno As Integer, ByVal icardArray() As Long) As Integer
 
         Dim returnTemp As Integer
 
@@ -413,7 +413,7 @@ Public Class ClassChar
 
         cash = icash
         saving = isaving
-        lord = ilord
+        loan = iloan
 
 
         location = ilocation
@@ -486,7 +486,7 @@ Public Class ClassChar
     ''' The combo indexes are id - 1, transport - 1 and duelNo - 1. Style, type and god are used
     ''' directly. A value outside a combo's item range throws ArgumentOutOfRangeException.
     ''' </summary>
-    Public Sub displayChar(ByRef cmbID As ComboBox, ByRef lstStyle As ComboBox, ByRef lstType As ComboBox, ByRef tbxPoints As TextBox, ByRef tbxCash As TextBox, ByRef tbxsaving As TextBox, ByRef tbxLord As TextBox, ByRef tbxLocation As TextBox, ByRef tbxDirection As TextBox, ByRef cmbGod As ComboBox, ByRef tbxGodEffect As TextBox, ByRef tbxStepwalk As TextBox, ByRef tbxInvisible As TextBox, _
+    Public Sub displayChar(ByRef cmbID As ComboBox, ByRef lstStyle As ComboBox, ByRef lstType As ComboBox, ByRef tbxPoints As TextBox, ByRef tbxCash As TextBox, ByRef tbxsaving As TextBox, ByRef tbxLoan As TextBox, ByRef tbxLocation As TextBox, ByRef tbxDirection As TextBox, ByRef cmbGod As ComboBox, ByRef tbxGodEffect As TextBox, ByRef tbxStepwalk As TextBox, ByRef tbxInvisible As TextBox, _
                             ByRef tbxSecuDay As TextBox, ByRef lstTransport As ComboBox, ByRef lstDuelNo As ComboBox)
 
         cArrayToCmb(charArray, cmbID, False)
@@ -509,7 +509,7 @@ Public Class ClassChar
 
         tbxCash.Text = CStr(cash)
         tbxsaving.Text = CStr(saving)
-        tbxLord.Text = CStr(lord)
+        tbxLoan.Text = CStr(loan)
 
         tbxLocation.Text = CStr(location)
 

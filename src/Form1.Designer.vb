@@ -35,10 +35,10 @@ Partial Class Form1
     Friend WithEvents tbxGodDay As System.Windows.Forms.TextBox
     Friend WithEvents MenuItem5 As System.Windows.Forms.MenuItem
     Friend WithEvents SaveFileDialog1 As System.Windows.Forms.SaveFileDialog
-    Friend WithEvents tbxLord As System.Windows.Forms.TextBox
+    Friend WithEvents tbxLoan As System.Windows.Forms.TextBox
     Friend WithEvents grpPlayerInfo As System.Windows.Forms.GroupBox
     Friend WithEvents lblDirection As System.Windows.Forms.Label
-    Friend WithEvents lblLord As System.Windows.Forms.Label
+    Friend WithEvents lblLoan As System.Windows.Forms.Label
     Friend WithEvents lblSaving As System.Windows.Forms.Label
     Friend WithEvents lblCash As System.Windows.Forms.Label
     Friend WithEvents lblSelectPlayer As System.Windows.Forms.Label
@@ -87,8 +87,8 @@ Partial Class Form1
         Me.cmbCtrlType = New System.Windows.Forms.ComboBox
         Me.cmbStyle = New System.Windows.Forms.ComboBox
         Me.lblStyle = New System.Windows.Forms.Label
-        Me.tbxLord = New System.Windows.Forms.TextBox
-        Me.lblLord = New System.Windows.Forms.Label
+        Me.tbxLoan = New System.Windows.Forms.TextBox
+        Me.lblLoan = New System.Windows.Forms.Label
         Me.tbxSaving = New System.Windows.Forms.TextBox
         Me.lblSaving = New System.Windows.Forms.Label
         Me.tbxCash = New System.Windows.Forms.TextBox
@@ -200,8 +200,8 @@ Partial Class Form1
         Me.grpPlayerInfo.Controls.Add(Me.cmbCtrlType)
         Me.grpPlayerInfo.Controls.Add(Me.cmbStyle)
         Me.grpPlayerInfo.Controls.Add(Me.lblStyle)
-        Me.grpPlayerInfo.Controls.Add(Me.tbxLord)
-        Me.grpPlayerInfo.Controls.Add(Me.lblLord)
+        Me.grpPlayerInfo.Controls.Add(Me.tbxLoan)
+        Me.grpPlayerInfo.Controls.Add(Me.lblLoan)
         Me.grpPlayerInfo.Controls.Add(Me.tbxSaving)
         Me.grpPlayerInfo.Controls.Add(Me.lblSaving)
         Me.grpPlayerInfo.Controls.Add(Me.tbxCash)
@@ -246,22 +246,22 @@ Partial Class Form1
         Me.lblStyle.TabIndex = 19
         Me.lblStyle.Text = "服飾"
         '
-        'tbxLord
+        'tbxLoan
         '
-        Me.tbxLord.Location = New System.Drawing.Point(64, 208)
-        Me.tbxLord.Name = "tbxLord"
-        Me.tbxLord.Size = New System.Drawing.Size(120, 22)
-        Me.tbxLord.TabIndex = 18
-        Me.tbxLord.Text = ""
+        Me.tbxLoan.Location = New System.Drawing.Point(64, 208)
+        Me.tbxLoan.Name = "tbxLoan"
+        Me.tbxLoan.Size = New System.Drawing.Size(120, 22)
+        Me.tbxLoan.TabIndex = 18
+        Me.tbxLoan.Text = ""
         '
-        'lblLord
+        'lblLoan
         '
-        Me.lblLord.ImeMode = System.Windows.Forms.ImeMode.NoControl
-        Me.lblLord.Location = New System.Drawing.Point(24, 208)
-        Me.lblLord.Name = "lblLord"
-        Me.lblLord.Size = New System.Drawing.Size(32, 23)
-        Me.lblLord.TabIndex = 17
-        Me.lblLord.Text = "貸款"
+        Me.lblLoan.ImeMode = System.Windows.Forms.ImeMode.NoControl
+        Me.lblLoan.Location = New System.Drawing.Point(24, 208)
+        Me.lblLoan.Name = "lblLoan"
+        Me.lblLoan.Size = New System.Drawing.Size(32, 23)
+        Me.lblLoan.TabIndex = 17
+        Me.lblLoan.Text = "貸款"
         '
         'tbxSaving
         '

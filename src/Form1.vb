@@ -265,7 +265,7 @@ Public Class Form1
         ' Set before the display calls so a later saveInfoToClass writes back to this player.
         editingPlayer = cmbPlayer.SelectedIndex
 
-        playerArray(cmbPlayer.SelectedIndex).displayChar(cmbChar, cmbStyle, cmbCtrlType, tbxPoints, tbxCash, tbxSaving, tbxLord, _
+        playerArray(cmbPlayer.SelectedIndex).displayChar(cmbChar, cmbStyle, cmbCtrlType, tbxPoints, tbxCash, tbxSaving, tbxLoan, _
                         tbxLocation, tbxDirection, cmbGod, tbxGodDay, tbxStepWalkDay, tbxInvisibleDay, _
                         tbxSecuDay, cmbTransport, cmbDuelNo)
 
@@ -313,7 +313,7 @@ Public Class Form1
         ' Cash, savings and loan share the 0..99,999,999 range.
         If (Not isLong(tbxCash, 0, cMaxValue)) Then Return False
         If (Not isLong(tbxSaving, 0, cMaxValue)) Then Return False
-        If (Not isLong(tbxLord, 0, cMaxValue)) Then Return False
+        If (Not isLong(tbxLoan, 0, cMaxValue)) Then Return False
 
         'Status          
         If (Not isLong(tbxLocation, 0, 255)) Then Return False
@@ -358,7 +358,7 @@ Public Class Form1
             invisibleDay As Long, _
             stepWalkDay As Long, _
             godDay As Long, _
-            lord As Long, _
+            loan As Long, _
             saving As Long, _
             cash As Long, _
             point As Long, _
@@ -378,7 +378,7 @@ Public Class Form1
         point = CLng(tbxPoints.Text)
         cash = CLng(tbxCash.Text)
         saving = CLng(tbxSaving.Text)
-        lord = CLng(tbxLord.Text)
+        loan = CLng(tbxLoan.Text)
         location = CLng(tbxLocation.Text)
         direction = CLng(tbxDirection.Text)
         god = cmbGod.SelectedIndex
@@ -407,7 +407,7 @@ Public Class Form1
 
         offsetChanged = playerArray(editingPlayer).saveChange(buffer, _
                   playerID, Style, point, _
-                  cash, saving, lord, location, _
+                  cash, saving, loan, location, _
                   direction, god, godDay, stepWalkDay, _
                   invisibleDay, secuDay, ctrlType, transport, _
                   dueNo, cardNoArray, stockNoArray)
