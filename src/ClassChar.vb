@@ -23,7 +23,7 @@ Public Class ClassChar
     Private stepWalkEffectDayOffset As Long
     Private invisibleEffectDayOffset As Long
     Private transportOffset As Long
-    Private duelNoOffset As Long
+    Private diceNoOffset As Long
     Private pointOffset As Long
     Private cashOffset As Long
     Private savingOffset As Long
@@ -69,7 +69,7 @@ Public Class ClassChar
     Private secu As Long
     Private type As Long
     Private transport As Long
-    Private duelNo As Long
+    Private diceNo As Long
     Private stockTotal As Long
 
     Private cardArray(7) As Long
@@ -90,7 +90,7 @@ Public Class ClassChar
         invisibleEffectDayOffset = locationOffset + 48
 
         transportOffset = locationOffset + 60
-        duelNoOffset = locationOffset + 64
+        diceNoOffset = locationOffset + 64
         pointOffset = locationOffset + 68
         cashOffset = locationOffset + 72
 
@@ -112,7 +112,7 @@ Public Class ClassChar
 
 
         transport = ReadBufferNum(buffer, transportOffset, 4)
-        duelNo = ReadBufferNum(buffer, duelNoOffset, 4)
+        diceNo = ReadBufferNum(buffer, diceNoOffset, 4)
         points = ReadBufferNum(buffer, pointOffset, 4)
         cash = ReadBufferNum(buffer, cashOffset, 4)
         saving = ReadBufferNum(buffer, savingOffset, 4)
@@ -184,7 +184,7 @@ Public Class ClassChar
         invisibleEffectDayOffset = locationOffset + 48
 
         transportOffset = locationOffset + 60
-        duelNoOffset = locationOffset + 64
+        diceNoOffset = locationOffset + 64
         pointOffset = locationOffset + 68
         cashOffset = locationOffset + 72
 
@@ -217,7 +217,7 @@ Public Class ClassChar
         WriteBufferNum(buffer, stepWalkEffectDayOffset, stepWalk, 4)
         WriteBufferNum(buffer, invisibleEffectDayOffset, invisible, 4)
         WriteBufferNum(buffer, transportOffset, transport, 4)
-        WriteBufferNum(buffer, duelNoOffset, duelNo, 4)
+        WriteBufferNum(buffer, diceNoOffset, diceNo, 4)
         WriteBufferNum(buffer, pointOffset, points, 4)
         WriteBufferNum(buffer, cashOffset, cash, 4)
         WriteBufferNum(buffer, savingOffset, saving, 4)
@@ -276,10 +276,10 @@ Public Class ClassChar
     End Function
     ''' <summary>
     ''' Returns the change in buffer length in bytes: +4 or -4 for the secu field, plus the stock
-    ''' resize. The caller can use this with updateOffset. iid, itransport and iduelno are
+    ''' resize. The caller can use this with updateOffset. iid, itransport and idiceno are
     ''' zero-based combo indexes and are stored plus 1.
     ''' </summary>
-    Public Function saveChange(ByRef buffer As System.IO.MemoryStream, ByVal iid As Long, ByVal iStyle As Long, ByVal ipoints As Long, ByVal icash As Long, ByVal isaving As Long, ByVal iloan As Long, ByVal ilocation As Long, ByVal idirection As Long, ByVal igod As Long, ByVal igodeffect As Long, ByVal istepwalk As Long, ByVal iinvisible As Long, ByVal isecuDay As Long, ByVal itype As Integer, ByVal itransport As Integer, ByVal iduelno As Integer, ByVal icardArray() As Long, ByVal istockHoldArray() As Long) As Integer
+    Public Function saveChange(ByRef buffer As System.IO.MemoryStream, ByVal iid As Long, ByVal iStyle As Long, ByVal ipoints As Long, ByVal icash As Long, ByVal isaving As Long, ByVal iloan As Long, ByVal ilocation As Long, ByVal idirection As Long, ByVal igod As Long, ByVal igodeffect As Long, ByVal istepwalk As Long, ByVal iinvisible As Long, ByVal isecuDay As Long, ByVal itype As Integer, ByVal itransport As Integer, ByVal idiceno As Integer, ByVal icardArray() As Long, ByVal istockHoldArray() As Long) As Integer
 
         Dim returnTemp As Integer
         Dim temp As Byte()
@@ -341,7 +341,7 @@ Public Class ClassChar
 
         type = itype
         transport = itransport + 1
-        duelNo = iduelno + 1
+        diceNo = idiceno + 1
 
         secu = isecuDay
 
@@ -363,7 +363,7 @@ Public Class ClassChar
     ''' <summary>
     ''' Leaves stock holdings untouched. The return value here is 1, -1 or 0, not a byte count.
     ''' </summary>
-    Public Function saveChange(ByRef buffer As System.IO.MemoryStream, ByVal iid As Long, ByVal istyle As Long, ByVal ipoints As Long, ByVal icash As Long, ByVal isaving As Long, ByVal iloan As Long, ByVal ilocation As Long, ByVal idirection As Long, ByVal igod As Long, ByVal igodeffect As Long, ByVal istepwalk As Long, ByVal iinvisible As Long, ByVal isecuDay As Long, ByVal itype As Integer, ByVal itransport As Integer, ByVal iduelno As Integer, ByVal icardArray() As Long) As Integer
+    Public Function saveChange(ByRef buffer As System.IO.MemoryStream, ByVal iid As Long, ByVal istyle As Long, ByVal ipoints As Long, ByVal icash As Long, ByVal isaving As Long, ByVal iloan As Long, ByVal ilocation As Long, ByVal idirection As Long, ByVal igod As Long, ByVal igodeffect As Long, ByVal istepwalk As Long, ByVal iinvisible As Long, ByVal isecuDay As Long, ByVal itype As Integer, ByVal itransport As Integer, ByVal idiceno As Integer, ByVal icardArray() As Long) As Integer
 
         Dim returnTemp As Integer
 
@@ -427,7 +427,7 @@ Public Class ClassChar
 
         transport = itransport + 1
 
-        duelNo = iduelno + 1
+        diceNo = idiceno + 1
 
 
         Dim i As Integer
@@ -463,7 +463,7 @@ Public Class ClassChar
 
 
         temp = String.Format(temp, id, location, direction, god, godEffect, _
-                            stepWalk, invisible, transport, duelNo, points, cash, _
+                            stepWalk, invisible, transport, diceNo, points, cash, _
                             saving, stockTotal)
 
         Dim i As Integer
@@ -483,11 +483,11 @@ Public Class ClassChar
     End Function
 
     ''' <summary>
-    ''' The combo indexes are id - 1, transport - 1 and duelNo - 1. Style, type and god are used
+    ''' The combo indexes are id - 1, transport - 1 and diceNo - 1. Style, type and god are used
     ''' directly. A value outside a combo's item range throws ArgumentOutOfRangeException.
     ''' </summary>
     Public Sub displayChar(ByRef cmbID As ComboBox, ByRef lstStyle As ComboBox, ByRef lstType As ComboBox, ByRef tbxPoints As TextBox, ByRef tbxCash As TextBox, ByRef tbxsaving As TextBox, ByRef tbxLoan As TextBox, ByRef tbxLocation As TextBox, ByRef tbxDirection As TextBox, ByRef cmbGod As ComboBox, ByRef tbxGodEffect As TextBox, ByRef tbxStepwalk As TextBox, ByRef tbxInvisible As TextBox, _
-                            ByRef tbxSecuDay As TextBox, ByRef lstTransport As ComboBox, ByRef lstDuelNo As ComboBox)
+                            ByRef tbxSecuDay As TextBox, ByRef lstTransport As ComboBox, ByRef lstDiceNo As ComboBox)
 
         cArrayToCmb(charArray, cmbID, False)
 
@@ -522,7 +522,7 @@ Public Class ClassChar
 
 
         lstTransport.SelectedIndex = CInt(transport - 1)
-        lstDuelNo.SelectedIndex = CInt(duelNo - 1)
+        lstDiceNo.SelectedIndex = CInt(diceNo - 1)
 
     End Sub
 

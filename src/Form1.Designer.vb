@@ -44,7 +44,7 @@ Partial Class Form1
     Friend WithEvents lblSelectPlayer As System.Windows.Forms.Label
     Friend WithEvents lblPoints As System.Windows.Forms.Label
     Friend WithEvents grpStatus As System.Windows.Forms.GroupBox
-    Friend WithEvents lblDuelNo As System.Windows.Forms.Label
+    Friend WithEvents lblDiceNo As System.Windows.Forms.Label
     Friend WithEvents grpStockHold As System.Windows.Forms.GroupBox
     Friend WithEvents lblTransport As System.Windows.Forms.Label
     Friend WithEvents lblInvisible As System.Windows.Forms.Label
@@ -67,7 +67,7 @@ Partial Class Form1
     Friend WithEvents cmbStyle As System.Windows.Forms.ComboBox
     Friend WithEvents cmbCtrlType As System.Windows.Forms.ComboBox
     Friend WithEvents cmbTransport As System.Windows.Forms.ComboBox
-    Friend WithEvents cmbDuelNo As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbDiceNo As System.Windows.Forms.ComboBox
 
     <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
         Dim resources As System.Resources.ResourceManager = New System.Resources.ResourceManager(GetType(Form1))
@@ -96,11 +96,11 @@ Partial Class Form1
         Me.lblPoints = New System.Windows.Forms.Label
         Me.tbxPoints = New System.Windows.Forms.TextBox
         Me.grpStatus = New System.Windows.Forms.GroupBox
-        Me.cmbDuelNo = New System.Windows.Forms.ComboBox
+        Me.cmbDiceNo = New System.Windows.Forms.ComboBox
         Me.cmbTransport = New System.Windows.Forms.ComboBox
         Me.tbxSecuDay = New System.Windows.Forms.TextBox
         Me.lblSecu = New System.Windows.Forms.Label
-        Me.lblDuelNo = New System.Windows.Forms.Label
+        Me.lblDiceNo = New System.Windows.Forms.Label
         Me.lblTransport = New System.Windows.Forms.Label
         Me.tbxInvisibleDay = New System.Windows.Forms.TextBox
         Me.lblInvisible = New System.Windows.Forms.Label
@@ -319,11 +319,11 @@ Partial Class Form1
         '
         'grpStatus
         '
-        Me.grpStatus.Controls.Add(Me.cmbDuelNo)
+        Me.grpStatus.Controls.Add(Me.cmbDiceNo)
         Me.grpStatus.Controls.Add(Me.cmbTransport)
         Me.grpStatus.Controls.Add(Me.tbxSecuDay)
         Me.grpStatus.Controls.Add(Me.lblSecu)
-        Me.grpStatus.Controls.Add(Me.lblDuelNo)
+        Me.grpStatus.Controls.Add(Me.lblDiceNo)
         Me.grpStatus.Controls.Add(Me.lblTransport)
         Me.grpStatus.Controls.Add(Me.tbxInvisibleDay)
         Me.grpStatus.Controls.Add(Me.lblInvisible)
@@ -344,14 +344,14 @@ Partial Class Form1
         Me.grpStatus.TabStop = False
         Me.grpStatus.Text = "狀態"
         '
-        'cmbDuelNo
+        'cmbDiceNo
         '
-        Me.cmbDuelNo.ItemHeight = 12
-        Me.cmbDuelNo.Items.AddRange(New Object() {"1", "2", "3"})
-        Me.cmbDuelNo.Location = New System.Drawing.Point(136, 192)
-        Me.cmbDuelNo.Name = "cmbDuelNo"
-        Me.cmbDuelNo.Size = New System.Drawing.Size(104, 20)
-        Me.cmbDuelNo.TabIndex = 42
+        Me.cmbDiceNo.ItemHeight = 12
+        Me.cmbDiceNo.Items.AddRange(New Object() {"1", "2", "3"})
+        Me.cmbDiceNo.Location = New System.Drawing.Point(136, 192)
+        Me.cmbDiceNo.Name = "cmbDiceNo"
+        Me.cmbDiceNo.Size = New System.Drawing.Size(104, 20)
+        Me.cmbDiceNo.TabIndex = 42
         '
         'cmbTransport
         '
@@ -379,14 +379,14 @@ Partial Class Form1
         Me.lblSecu.TabIndex = 39
         Me.lblSecu.Text = "保鑣有效日數"
         '
-        'lblDuelNo
+        'lblDiceNo
         '
-        Me.lblDuelNo.ImeMode = System.Windows.Forms.ImeMode.NoControl
-        Me.lblDuelNo.Location = New System.Drawing.Point(136, 176)
-        Me.lblDuelNo.Name = "lblDuelNo"
-        Me.lblDuelNo.Size = New System.Drawing.Size(72, 23)
-        Me.lblDuelNo.TabIndex = 36
-        Me.lblDuelNo.Text = "擲骰數量"
+        Me.lblDiceNo.ImeMode = System.Windows.Forms.ImeMode.NoControl
+        Me.lblDiceNo.Location = New System.Drawing.Point(136, 176)
+        Me.lblDiceNo.Name = "lblDiceNo"
+        Me.lblDiceNo.Size = New System.Drawing.Size(72, 23)
+        Me.lblDiceNo.TabIndex = 36
+        Me.lblDiceNo.Text = "擲骰數量"
         '
         'lblTransport
         '

@@ -46,7 +46,7 @@ Public Class Form1
     Private stepWalkEffectDayOffset As Long = locationOffset + 28
     Private invisibleEffectDayOffset As Long = locationOffset + 48
     Private transportOffset As Long = locationOffset + 60
-    Private duelNoOffset As Long = locationOffset + 64
+    Private diceNoOffset As Long = locationOffset + 64
     Private pointOffset As Long = locationOffset + 68
     Private cashOffset As Long = locationOffset + 72
     Private savingOffset As Long = locationOffset + 76
@@ -218,7 +218,7 @@ Public Class Form1
             tbxTest.AppendText("龜步有效期: " & ReadBufferNum(buffer, stepWalkEffectDayOffset + startOffset, 4) & Environment.NewLine)
             tbxTest.AppendText("隱身有效期: " & ReadBufferNum(buffer, invisibleEffectDayOffset + startOffset, 4) & Environment.NewLine)
             tbxTest.AppendText("交通工具: " & ReadBufferNum(buffer, transportOffset + startOffset, 4) & Environment.NewLine)
-            tbxTest.AppendText("投骰數量: " & ReadBufferNum(buffer, duelNoOffset + startOffset, 4) & Environment.NewLine)
+            tbxTest.AppendText("投骰數量: " & ReadBufferNum(buffer, diceNoOffset + startOffset, 4) & Environment.NewLine)
             tbxTest.AppendText("點數: " & ReadBufferNum(buffer, pointOffset + startOffset, 4) & Environment.NewLine)
             tbxTest.AppendText("現金: " & ReadBufferNum(buffer, cashOffset + startOffset, 4) & Environment.NewLine)
             tbxTest.AppendText("畜儲: " & ReadBufferNum(buffer, savingOffset + startOffset, 4) & Environment.NewLine)
@@ -267,7 +267,7 @@ Public Class Form1
 
         playerArray(cmbPlayer.SelectedIndex).displayChar(cmbChar, cmbStyle, cmbCtrlType, tbxPoints, tbxCash, tbxSaving, tbxLoan, _
                         tbxLocation, tbxDirection, cmbGod, tbxGodDay, tbxStepWalkDay, tbxInvisibleDay, _
-                        tbxSecuDay, cmbTransport, cmbDuelNo)
+                        tbxSecuDay, cmbTransport, cmbDiceNo)
 
 
         playerArray(cmbPlayer.SelectedIndex).displayCard(cmbCardArray)
@@ -326,7 +326,7 @@ Public Class Form1
         If (Not chkDataInCmb(cmbStyle)) Then Return False
         If (Not chkDataInCmb(cmbCtrlType)) Then Return False
         If (Not chkDataInCmb(cmbTransport)) Then Return False
-        If (Not chkDataInCmb(cmbDuelNo)) Then Return False
+        If (Not chkDataInCmb(cmbDiceNo)) Then Return False
 
         ' The box is enabled only for character index 15. Otherwise it holds the non-numeric
         ' placeholder text and must not be checked.
@@ -354,7 +354,7 @@ Public Class Form1
     Public Function saveInfoToClass() As Integer
         Dim playerID As Long, _
             transport As Integer, _
-            dueNo As Integer, _
+            diceNo As Integer, _
             invisibleDay As Long, _
             stepWalkDay As Long, _
             godDay As Long, _
@@ -386,7 +386,7 @@ Public Class Form1
         stepWalkDay = CLng(tbxStepWalkDay.Text)
         invisibleDay = CLng(tbxInvisibleDay.Text)
         transport = cmbTransport.SelectedIndex
-        dueNo = cmbDuelNo.SelectedIndex
+        diceNo = cmbDiceNo.SelectedIndex
         If tbxSecuDay.Enabled Then
             secuDay = CLng(tbxSecuDay.Text)
         Else
@@ -410,7 +410,7 @@ Public Class Form1
                   cash, saving, loan, location, _
                   direction, god, godDay, stepWalkDay, _
                   invisibleDay, secuDay, ctrlType, transport, _
-                  dueNo, cardNoArray, stockNoArray)
+                  diceNo, cardNoArray, stockNoArray)
 
         ' A non-zero result means the edited record changed length. Every later player's start
         ' must move by the same amount, or they are read and written at the wrong place.

@@ -35,7 +35,7 @@ Module SaveFileMaker
             ms.SetLength(record + 492 + 16 * stocks + If(ids(i) = 16, 4, 0))
             Put(w, record, 10 + i)
             Put(w, record + 60, 1)  ' transport, stored plus 1
-            w.Write(1)              ' duelNo, stored plus 1
+            w.Write(1)              ' diceNo, stored plus 1
             Put(w, record + 72, 1000 * (i + 1))
             For slot As Integer = 0 To 7
                 Put(w, record + 108 + 4 * slot, If(slot = 0, 3, If(slot = 1, 60, -1)))
